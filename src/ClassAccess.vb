@@ -52,15 +52,19 @@ Public Class ClassAccess
     End Function
 
     ''' <summary>
+    ''' Runs sSql with values bound in order to its ? placeholders.
     ''' Returns rows affected, the OleDbException ErrorCode on a provider error, or -1 otherwise;
     ''' strerr is cleared first and holds the message on failure.
     ''' </summary>
-    Public Shared Function ExectueDB(ByVal dbName As String, ByVal sSql As String, ByRef strerr As String) As Integer
+    Public Shared Function ExectueDB(ByVal dbName As String, ByVal sSql As String, ByRef strerr As String, ByVal ParamArray values() As Object) As Integer
         strerr = ""
 
         Try
             Dim myAccessConn As OleDbConnection = New OleDbConnection(GetConnectionString(dbName))
             Dim myAccessCommand As OleDbCommand = New OleDbCommand(sSql, myAccessConn)
+            For Each value As Object In values
+                myAccessCommand.Parameters.AddWithValue("?", value)
+            Next
 
             myAccessConn.Open()
             Dim iaffected As Integer = myAccessCommand.ExecuteNonQuery()

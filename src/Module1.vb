@@ -26,7 +26,6 @@ Module Module1
             Else
                 spath = System.AppDomain.CurrentDomain.BaseDirectory & "smanual_data\"
             End If
-            spath = System.AppDomain.CurrentDomain.BaseDirectory & "smanual_data\"
             setting.ServerPath = spath
         Catch ex As Exception
             ' Any read or conversion failure resets all fields to defaults, including sizes

@@ -65,6 +65,7 @@ Public Class frm00main
         ' Chapter folders have a two-character prefix and an underscore; Substring(3) drops them,
         ' e.g. "08_רשימת שלוחות" becomes "רשימת שלוחות".
         aryDirs = di.GetDirectories("??_*")
+        Array.Sort(aryDirs, Function(a, b) String.CompareOrdinal(a.Name, b.Name))
         For Each dd In aryDirs
 
             Dim btn As New UserPicture
@@ -154,6 +155,7 @@ Public Class frm00main
     ''' </summary>
     Private Sub GetAllData(CurrentDir As String, CurrentNode As TreeNode)
         Dim aryFiles() As String = IO.Directory.GetFileSystemEntries(CurrentDir, "??_*")
+        Array.Sort(aryFiles, StringComparer.Ordinal)
         For Each item As String In aryFiles
             Dim DirsPreNumber As String = item.Substring(0, 2)
             If IO.Directory.Exists(item) Then
@@ -211,8 +213,8 @@ Public Class frm00main
     ''' Needs SelectedFolder, which phoneClick sets. Returns "" when no main file exists.
     ''' </summary>
     Private Function GetMainFileName() As String
-        Dim pos As Integer = SelectedFolder.LastIndexOf("\")
-        ' Substring(pos) keeps the backslash, so Substring(4) drops it plus the three-character
+        Dim pos As Integer = SelectedFolder.LastIndexOfAny({"\"c, "/"c})
+        ' Substring(pos) keeps the separator, so Substring(4) drops it plus the three-character
         ' prefix; e.g. "...\08_רשימת שלוחות" gives "...\08_רשימת שלוחות\רשימת שלוחות". Extensions
         ' are tried as .htm, .jpg, then .png.
         Dim MainName As String = SelectedFolder & "\" & SelectedFolder.Substring(pos).Substring(4)
