@@ -4,10 +4,21 @@ Imports TallaRa
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Starts frm00main as the program does, on a data folder that a test makes.
+''' Starts frm00main as the program does, on a data folder that a test makes, and answers the
+''' dialogs that it opens.
 ''' </summary>
 Module Harness
     Public ReadOnly AppDir As String
+
+    ''' <summary>
+    ''' Texts of the message boxes that opened since the last start; each is closed once seen.
+    ''' </summary>
+    Public ReadOnly Messages As New List(Of String)
+
+    ''' <summary>
+    ''' Fills in the next frmDetails that opens, as a user would, and is then cleared.
+    ''' </summary>
+    Public Answer As Action(Of frmDetails)
 
     ''' <summary>
     ''' The program appends file names to BaseDirectory, which ends with a separator when it starts
@@ -25,7 +36,7 @@ Module Harness
     ''' Returns the folder, with a trailing "/".
     ''' </summary>
     Public Function MakeData(ParamArray entries() As String) As String
-        Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), "tallara-" & Guid.NewGuid.ToString("N"))
+        Dim root As String = AppDir & "testdata/" & Guid.NewGuid.ToString("N")
         IO.Directory.CreateDirectory(root)
         For Each entry As String In entries
             Dim full As String = IO.Path.Combine(root, entry)
@@ -48,11 +59,29 @@ Module Harness
     ''' </summary>
     Public Function StartForm() As frm00main
         Dim frm As New frm00main
+        Messages.Clear()
+        Dim watcher As New Timer With {.Interval = 100}
+        AddHandler watcher.Tick, AddressOf AnswerDialogs
+        AddHandler frm.Disposed, Sub() watcher.Dispose()
+        watcher.Start()
         frm.Show()
         Pump(Function() frm.lblUpTree.Text <> "")
         WaitPage(frm)
         Return frm
     End Function
+
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If open.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(open.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(open))
+                open.Close()
+            ElseIf TypeOf open Is frmDetails AndAlso Answer IsNot Nothing AndAlso open.Visible Then
+                Dim fill As Action(Of frmDetails) = Answer
+                Answer = Nothing
+                fill(open)
+            End If
+        Next
+    End Sub
 
     ''' <summary>
     ''' Waits for the page that Web1 is loading, when it loads one.
