@@ -76,9 +76,9 @@ Module Harness
                 Messages.Add(open.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(open))
                 open.Close()
             ElseIf TypeOf open Is frmDetails AndAlso Answer IsNot Nothing AndAlso open.Visible Then
-                Dim fill As Action(Of frmDetails) = Answer
+                ' Run after this tick, so that the timer can close a message box that it opens.
+                open.BeginInvoke(Answer, open)
                 Answer = Nothing
-                fill(open)
             End If
         Next
     End Sub

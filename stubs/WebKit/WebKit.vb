@@ -88,6 +88,7 @@ Namespace Mono.WebKit
     ''' </summary>
     Friend Class Browser
         Private handle As IntPtr
+        Private address As String
         Private page As Page
         Private loadFinished As LoadFinishedEventHandler
 
@@ -117,6 +118,7 @@ Namespace Mono.WebKit
         ''' navigation has replaced the page by then.
         ''' </summary>
         Public Sub Go(url As String)
+            address = url
             Dim doc As New HtmlDocument
             Dim uri As String = url
             If url <> "about:blank" Then
@@ -131,6 +133,13 @@ Namespace Mono.WebKit
                 Sub()
                     If page Is current AndAlso loadFinished IsNot Nothing Then loadFinished(Me, New LoadFinishedEventArgs(uri))
                 End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' WebBrowser.Refresh, which Mono also calls when a dialog disables and enables the window.
+        ''' </summary>
+        Public Sub Reload(ByVal [option] As ReloadOption)
+            If address IsNot Nothing Then Go(address)
         End Sub
     End Class
 
