@@ -69,8 +69,8 @@ Partial Class frmDetails
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 34.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 34.0!))
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 34.0!))
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 34.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(384, 238)
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(384, 276)
         Me.TableLayoutPanel1.TabIndex = 0
         '
         'lblFname
@@ -154,7 +154,7 @@ Partial Class frmDetails
         'cmdSave
         '
         Me.cmdSave.Name = "cmdSave"
-        Me.cmdSave.Size = New System.Drawing.Size(100, 28)
+        Me.cmdSave.Size = New System.Drawing.Size(100, 32)
         Me.cmdSave.TabIndex = 12
         Me.cmdSave.Text = "שמירה"
         Me.cmdSave.UseVisualStyleBackColor = True
@@ -163,7 +163,7 @@ Partial Class frmDetails
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdCancel.Name = "cmdCancel"
-        Me.cmdCancel.Size = New System.Drawing.Size(100, 28)
+        Me.cmdCancel.Size = New System.Drawing.Size(100, 32)
         Me.cmdCancel.TabIndex = 13
         Me.cmdCancel.Text = "ביטול"
         Me.cmdCancel.UseVisualStyleBackColor = True
@@ -174,7 +174,7 @@ Partial Class frmDetails
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.cmdCancel
-        Me.ClientSize = New System.Drawing.Size(384, 238)
+        Me.ClientSize = New System.Drawing.Size(384, 276)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(177, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
