@@ -16,7 +16,7 @@ Public Class ExtensionTests
         Using frm As frm00main = StartList()
             Dim doc As HtmlDocument = frm.Web1.Document
             Assert.Equal({"שם פרטי", "שם משפחה", "שלוחה", "מספר ישיר", "סלולארי", "תפקיד"},
-                         doc.GetElementsByTagName("th").Cast(Of HtmlElement).Select(Function(th) th.InnerText))
+                         doc.GetElementsByTagName("th").Cast(Of HtmlElement).Select(Function(th) th.InnerHtml))
             Assert.Equal({"Avi|Cohen|202|03-2|050-2|Help", "Dana|Levi|201|03-1|050-1|Sales"}, Table(frm))
 
             Dim listed() As HtmlElement = Rows(frm)
@@ -178,7 +178,7 @@ Public Class ExtensionTests
     End Function
 
     Private Function Table(frm As frm00main) As String()
-        Return Rows(frm).Select(Function(tr) String.Join("|", tr.All.Cast(Of HtmlElement).Select(Function(td) td.InnerText))).ToArray()
+        Return Rows(frm).Select(Function(tr) String.Join("|", tr.All.Cast(Of HtmlElement).Select(Function(td) td.InnerHtml))).ToArray()
     End Function
 
     Private Function Fields(details As frmDetails) As String

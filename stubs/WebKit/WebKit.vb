@@ -216,16 +216,6 @@ Namespace Mono.WebKit
             Return All.Where(Function(n) String.Equals(n.html.Name, tagName, StringComparison.OrdinalIgnoreCase)).ToList()
         End Function
 
-        Public ReadOnly Property TagName As String
-            Get
-                Return html.Name.ToUpperInvariant()
-            End Get
-        End Property
-
-        Public Function HasAttribute(name As String) As Boolean
-            Return html.Attributes.Contains(name.ToLowerInvariant())
-        End Function
-
         Public Function GetAttribute(name As String) As String
             Return html.GetAttributeValue(name.ToLowerInvariant(), "")
         End Function
@@ -252,10 +242,7 @@ Namespace Mono.WebKit
             End Set
         End Property
 
-        Public Property InnerText As String
-            Get
-                Return HtmlEntity.DeEntitize(html.InnerText)
-            End Get
+        Public WriteOnly Property InnerText As String
             Set(value As String)
                 html.RemoveAllChildren()
                 html.AppendChild(html.OwnerDocument.CreateTextNode(HtmlDocument.HtmlEncode(value)))
