@@ -58,10 +58,12 @@ Public Class ClassAccess
     ''' </summary>
     Public Shared Function ExectueDB(ByVal dbName As String, ByVal sSql As String, ByRef strerr As String, ByVal ParamArray values() As Object) As Integer
         strerr = ""
+        Dim myAccessConn As OleDbConnection = Nothing
+        Dim myAccessCommand As OleDbCommand = Nothing
 
         Try
-            Dim myAccessConn As OleDbConnection = New OleDbConnection(GetConnectionString(dbName))
-            Dim myAccessCommand As OleDbCommand = New OleDbCommand(sSql, myAccessConn)
+            myAccessConn = New OleDbConnection(GetConnectionString(dbName))
+            myAccessCommand = New OleDbCommand(sSql, myAccessConn)
             For Each value As Object In values
                 myAccessCommand.Parameters.AddWithValue("?", value)
             Next
@@ -70,9 +72,6 @@ Public Class ClassAccess
             Dim iaffected As Integer = myAccessCommand.ExecuteNonQuery()
             myAccessConn.Close()
 
-            myAccessCommand.Dispose()
-            myAccessConn.Dispose()
-
             ExectueDB = iaffected
         Catch ex As OleDb.OleDbException
             strerr = ex.Message
@@ -80,6 +79,9 @@ Public Class ClassAccess
         Catch ex As Exception
             strerr = ex.Message
             ExectueDB = -1
+        Finally
+            If myAccessCommand IsNot Nothing Then myAccessCommand.Dispose()
+            If myAccessConn IsNot Nothing Then myAccessConn.Dispose()
         End Try
 
     End Function

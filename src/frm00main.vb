@@ -515,6 +515,7 @@ Public Class frm00main
 
     End Sub
     Private Sub AddObjects()
+        Me.CurrentRow = Nothing
         If Web1.Document Is Nothing Then Exit Sub
         Dim theDoc As HtmlDocument = Web1.Document
 
@@ -527,7 +528,7 @@ Public Class frm00main
         btnAdd.AttachEventHandler("onclick", AddressOf Me.AddData)
 
         Dim btnEdit As HtmlElement = theDoc.CreateElement("BUTTON")
-        btnEdit.SetAttribute("value", "עריכה")
+        btnEdit.InnerHtml = "עריכה"
         btnEdit.Style = StyleButton
         btnEdit.AttachEventHandler("onclick", AddressOf Me.EditData)
 
@@ -698,7 +699,7 @@ Public Class frm00main
         ' Cells are read in display order, so the shown columns must come as fname, lname, number,
         ' did, cellular, job; fewer than six cells throws on the indexing below.
         For Each btn As HtmlElement In CurrentRow.All
-            Lst.Add(btn.InnerHtml)
+            Lst.Add(btn.InnerText)
         Next
         Dim frm As New frmDetails
         frm.Tag = "edit"

@@ -15,6 +15,7 @@ Public Class ExtensionTests
         Insert("Avi", "Cohen", "202", "03-2", "050-2", "Help")
         Using frm As frm00main = StartList()
             Dim doc As HtmlDocument = frm.Web1.Document
+            Assert.Equal({"הוספה", "עריכה", "מחיקה"}, doc.GetElementsByTagName("button").Cast(Of HtmlElement).Select(Function(b) b.InnerHtml))
             Assert.Equal({"שם פרטי", "שם משפחה", "שלוחה", "מספר ישיר", "סלולארי", "תפקיד"},
                          doc.GetElementsByTagName("th").Cast(Of HtmlElement).Select(Function(th) th.InnerHtml))
             Assert.Equal({"Avi|Cohen|202|03-2|050-2|Help", "Dana|Levi|201|03-1|050-1|Sales"}, Table(frm))
@@ -96,6 +97,9 @@ Public Class ExtensionTests
             Dim stayedOpen As Boolean
             IO.File.Move(db, db & ".away")
             Try
+                PageButton(frm, 2).RaiseEvent("onclick")
+                Pump(Function() Messages.Count = 1)
+                WaitPage(frm)
                 Answer = Sub(details)
                              SetFields(details, "Noa", "", "", "", "", "")
                              details.cmdSave.PerformClick()
@@ -103,8 +107,6 @@ Public Class ExtensionTests
                              details.cmdCancel.PerformClick()
                          End Sub
                 PageButton(frm, 0).RaiseEvent("onclick")
-                WaitPage(frm)
-                PageButton(frm, 2).RaiseEvent("onclick")
                 Pump(Function() Messages.Count = 2)
             Finally
                 IO.File.Move(db & ".away", db)

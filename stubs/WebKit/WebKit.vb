@@ -242,10 +242,13 @@ Namespace Mono.WebKit
             End Set
         End Property
 
-        Public WriteOnly Property InnerText As String
+        Public Property InnerText As String
+            Get
+                Return HtmlEntity.DeEntitize(html.InnerText)
+            End Get
             Set(value As String)
                 html.RemoveAllChildren()
-                html.AppendChild(html.OwnerDocument.CreateTextNode(HtmlDocument.HtmlEncode(value)))
+                html.AppendChild(html.OwnerDocument.CreateTextNode(value.Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")))
             End Set
         End Property
 
