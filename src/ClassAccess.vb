@@ -56,7 +56,7 @@ Public Class ClassAccess
     ''' Returns rows affected, the OleDbException ErrorCode on a provider error, or -1 otherwise;
     ''' strerr is cleared first and holds the message on failure.
     ''' </summary>
-    Public Shared Function ExectueDB(ByVal dbName As String, ByVal sSql As String, ByRef strerr As String, ByVal ParamArray values() As Object) As Integer
+    Public Shared Function ExecuteDB(ByVal dbName As String, ByVal sSql As String, ByRef strerr As String, ByVal ParamArray values() As Object) As Integer
         strerr = ""
         Dim myAccessConn As OleDbConnection = Nothing
         Dim myAccessCommand As OleDbCommand = Nothing
@@ -72,13 +72,13 @@ Public Class ClassAccess
             Dim iaffected As Integer = myAccessCommand.ExecuteNonQuery()
             myAccessConn.Close()
 
-            ExectueDB = iaffected
+            ExecuteDB = iaffected
         Catch ex As OleDb.OleDbException
             strerr = ex.Message
-            ExectueDB = ex.ErrorCode
+            ExecuteDB = ex.ErrorCode
         Catch ex As Exception
             strerr = ex.Message
-            ExectueDB = -1
+            ExecuteDB = -1
         Finally
             If myAccessCommand IsNot Nothing Then myAccessCommand.Dispose()
             If myAccessConn IsNot Nothing Then myAccessConn.Dispose()

@@ -4,7 +4,7 @@ Module Module1
         Dim mpath As String = System.AppDomain.CurrentDomain.BaseDirectory
         Dim fPath As String = mpath & "setting\ephone.ini"
         If Not IO.File.Exists(fPath) Then
-            LoadDefualtSetting()
+            LoadDefaultSetting()
             Exit Sub
         End If
         Try
@@ -30,11 +30,11 @@ Module Module1
         Catch ex As Exception
             ' Any read or conversion failure resets all fields to defaults, including sizes
             ' already parsed.
-            LoadDefualtSetting()
+            LoadDefaultSetting()
         End Try
     End Sub
 
-    Private Sub LoadDefualtSetting()
+    Private Sub LoadDefaultSetting()
         setting.cap_fsize = 10
         setting.tree_fsize = 10
         setting.ServerPath = System.AppDomain.CurrentDomain.BaseDirectory & "smanual_data\"

@@ -86,7 +86,7 @@ Public Class frm00main
             LoadFirstButton()
         End If
 
-        Dim btn As UserPicture = GetUsercByCaption(caption)
+        Dim btn As UserPicture = GetButtonByCaption(caption)
         If IsNothing(btn) Then
             LoadFirstButton()
         Else
@@ -201,7 +201,7 @@ Public Class frm00main
             nodeToAddTo.Nodes.Add(aNode)
         Next subDir
     End Sub
-    Private Function z_getColotr(theDigit As String) As Color
+    Private Function GetColor(theDigit As String) As Color
         Select Case theDigit
             Case "0" : Return Color.Black
             Case "1" : Return Color.Blue
@@ -277,13 +277,13 @@ Public Class frm00main
     End Sub
 
     Private Sub ReadSizeSetting()
-        xx_ReadFormSize()
+        ReadFormSize()
     End Sub
     ''' <summary>
     ''' A missing setting keeps the current size and splitters with location 0,0; a non-numeric
     ''' entry throws from Integer.Parse. Splitter distances are read only when fsize is set.
     ''' </summary>
-    Private Sub xx_ReadFormSize()
+    Private Sub ReadFormSize()
 
         Dim x As Integer = 0
         Dim y As Integer = 0
@@ -321,17 +321,17 @@ Public Class frm00main
     End Sub
 
     Private Sub SaveFormSetting()
-        zz_SaveFormSize()
-        xx_SaveLastButton()
+        SaveFormSize()
+        SaveLastButton()
     End Sub
-    Private Sub xx_SaveLastButton()
+    Private Sub SaveLastButton()
         ' GetLastButton matches this against button captions on the next start, since phoneClick
         ' copies the button caption into lblUpTree.
         My.Settings.caption = Me.lblUpTree.Text
         My.Settings.Save()
     End Sub
 
-    Private Sub zz_SaveFormSize()
+    Private Sub SaveFormSize()
         Dim x As Point = Me.Location
         Dim h As Size = Me.Size
         ' Location and Size of a minimized or maximized window are not its normal bounds, so
@@ -340,7 +340,7 @@ Public Class frm00main
             x = Me.RestoreBounds.Location
             h = Me.RestoreBounds.Size
         End If
-        ' Written as "x,y,w,h", e.g. "100,50,860,478", the order xx_ReadFormSize parses.
+        ' Written as "x,y,w,h", e.g. "100,50,860,478", the order ReadFormSize parses.
         Dim thestr As String = String.Join(",", x.X, x.Y, h.Width, h.Height)
         Dim theStr2 As String = String.Join(",", Me.SplitContainer1.SplitterDistance, Me.SplitContainer2.SplitterDistance)
 
@@ -348,7 +348,7 @@ Public Class frm00main
         My.Settings.splitter = theStr2
         My.Settings.Save()
     End Sub
-    Public Function GetUsercByCaption(caption As String) As UserPicture
+    Public Function GetButtonByCaption(caption As String) As UserPicture
         For Each btn As UserPicture In PanelButtons.Controls
             If btn.cmdModel.Text = caption Then
                 Return btn
@@ -490,7 +490,7 @@ Public Class frm00main
         Next
         Return ""
     End Function
-    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label1.DoubleClick
+    Private Sub Label1_DoubleClick(sender As Object, e As EventArgs) Handles Label1.DoubleClick
         Dim fDialog As New OpenFileDialog
         fDialog.DefaultExt = "ini"
         fDialog.Filter = "ini files|smanual.ini"
@@ -600,7 +600,7 @@ Public Class frm00main
             theRow.SetAttribute("ID", "row" & rowID)
             ' Each loop pass declares its own theRow, so every handler selects the row it was
             ' attached to, not the last one built.
-            theRow.AttachEventHandler("onclick", Sub() Me.SelectedText(theRow, EventArgs.Empty))
+            theRow.AttachEventHandler("onclick", Sub() Me.SelectRow(theRow, EventArgs.Empty))
             theBody.AppendChild(theRow)
             Dim theCOL As HtmlElement
             For Each dc As DataColumn In DT.Columns
@@ -669,7 +669,7 @@ Public Class frm00main
     ''' "col"), then marks the clicked row. CurrentRow is the row that EditData and DeleteData act
     ''' on.
     ''' </summary>
-    Private Sub SelectedText(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectRow(ByVal sender As Object, ByVal e As EventArgs)
         Dim theRow As HtmlElement = DirectCast(sender, HtmlElement)
         If IsNothing(theRow) Then Exit Sub
         Dim theTable As HtmlElementCollection = Web1.Document.All
@@ -729,7 +729,7 @@ Public Class frm00main
         Dim sQuery As String = "DELETE FROM ext_list WHERE id=" & idValue.ToString
         Dim error_string As String = ""
 
-        Dim iResult = ClassAccess.ExectueDB(sDB, sQuery, error_string)
+        Dim iResult = ClassAccess.ExecuteDB(sDB, sQuery, error_string)
         ' Success is judged by error_string being empty, not by iResult.
         If error_string = "" Then
             Me.timerRefresh.Start()

@@ -40,7 +40,7 @@ Public Class frmDetails
         End If
         Dim error_string As String = ""
 
-        ClassAccess.ExectueDB(sDB, sQuery, error_string, values.ToArray)
+        ClassAccess.ExecuteDB(sDB, sQuery, error_string, values.ToArray)
         If error_string = "" Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Else

@@ -5,7 +5,7 @@ Public Class ExtensionTests
 
     Public Sub New()
         Dim err As String = ""
-        ClassAccess.ExectueDB(db, "DELETE FROM ext_list", err)
+        ClassAccess.ExecuteDB(db, "DELETE FROM ext_list", err)
         Assert.Equal("", err)
     End Sub
 
@@ -122,7 +122,7 @@ Public Class ExtensionTests
     Public Sub ClassAccess_MissingFileAndBadSql_GiveAnErrorTextAndANonZeroResult()
         Dim missing As String = AppDir & "missing.accdb"
         Dim err As String = ""
-        Assert.NotEqual(0, ClassAccess.ExectueDB(missing, "DELETE FROM ext_list", err))
+        Assert.NotEqual(0, ClassAccess.ExecuteDB(missing, "DELETE FROM ext_list", err))
         Assert.NotEqual("", err)
         Assert.False(IO.File.Exists(missing))
 
@@ -130,7 +130,7 @@ Public Class ExtensionTests
         Assert.NotEqual(0, ClassAccess.getDataTable(missing, "SELECT * FROM ext_list", New DataTable, err))
         Assert.NotEqual("", err)
 
-        Assert.NotEqual(0, ClassAccess.ExectueDB(db, "DELETE FROM no_such_table", err))
+        Assert.NotEqual(0, ClassAccess.ExecuteDB(db, "DELETE FROM no_such_table", err))
         Assert.NotEqual("", err)
 
         err = ""
@@ -140,7 +140,7 @@ Public Class ExtensionTests
 
     Private Sub Insert(ParamArray values() As Object)
         Dim err As String = ""
-        ClassAccess.ExectueDB(db, "INSERT INTO ext_list (ext_fname, ext_lname, ext_number, ext_did, ext_cellular, ext_job) VALUES (?, ?, ?, ?, ?, ?)", err, values)
+        ClassAccess.ExecuteDB(db, "INSERT INTO ext_list (ext_fname, ext_lname, ext_number, ext_did, ext_cellular, ext_job) VALUES (?, ?, ?, ?, ?, ?)", err, values)
         Assert.Equal("", err)
     End Sub
 

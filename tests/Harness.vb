@@ -106,7 +106,7 @@ Module Harness
     End Function
 
     Public Sub ClickChapter(frm As frm00main, caption As String)
-        frm.GetUsercByCaption(caption).cmdModel.PerformClick()
+        frm.GetButtonByCaption(caption).cmdModel.PerformClick()
         WaitPage(frm)
     End Sub
 End Module

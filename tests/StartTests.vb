@@ -42,8 +42,8 @@ Public Class StartTests
             ClickChapter(frm, "b")
 
             Assert.Equal("b", frm.lblUpTree.Text)
-            Assert.Equal(Color.LightSteelBlue, frm.GetUsercByCaption("b").cmdModel.BackColor)
-            Assert.NotEqual(Color.LightSteelBlue, frm.GetUsercByCaption("a").cmdModel.BackColor)
+            Assert.Equal(Color.LightSteelBlue, frm.GetButtonByCaption("b").cmdModel.BackColor)
+            Assert.NotEqual(Color.LightSteelBlue, frm.GetButtonByCaption("a").cmdModel.BackColor)
             Assert.Equal("b(page one,sub(first,second))", TreeText(frm.Tree1.Nodes(0)))
         End Using
     End Sub
