@@ -289,8 +289,8 @@ Public Class frm00main
         Dim y As Integer = 0
         Dim h As Integer = Me.Size.Height
         Dim w As Integer = Me.Size.Width
-        Dim tree1 As Integer = Me.SplitContainer1.SplitterDistance
-        Dim tree2 As Integer = Me.SplitContainer2.SplitterDistance
+        Dim split1 As Integer = Me.SplitContainer1.SplitterDistance
+        Dim split2 As Integer = Me.SplitContainer2.SplitterDistance
 
         Dim theStr As String = My.Settings.fsize
         If Not String.IsNullOrWhiteSpace(theStr) Then
@@ -308,16 +308,16 @@ Public Class frm00main
             If Not String.IsNullOrWhiteSpace(theStr) Then
                 Dim arySplit() As String = theStr.Split(",")
                 If arySplit.Length = 2 Then
-                    tree1 = Integer.Parse(arySplit(0))
-                    tree2 = Integer.Parse(arySplit(1))
+                    split1 = Integer.Parse(arySplit(0))
+                    split2 = Integer.Parse(arySplit(1))
                 End If
             End If
         End If
 
         Me.Size = New Size(w, h)
         Me.Location = New Point(x, y)
-        Me.SplitContainer1.SplitterDistance = tree1
-        Me.SplitContainer2.SplitterDistance = tree2
+        Me.SplitContainer1.SplitterDistance = split1
+        Me.SplitContainer2.SplitterDistance = split2
     End Sub
 
     Private Sub SaveFormSetting()
@@ -332,16 +332,16 @@ Public Class frm00main
     End Sub
 
     Private Sub SaveFormSize()
-        Dim x As Point = Me.Location
-        Dim h As Size = Me.Size
+        Dim formLocation As Point = Me.Location
+        Dim formSize As Size = Me.Size
         ' Location and Size of a minimized or maximized window are not its normal bounds, so
         ' RestoreBounds is saved instead.
         If Me.WindowState <> FormWindowState.Normal Then
-            x = Me.RestoreBounds.Location
-            h = Me.RestoreBounds.Size
+            formLocation = Me.RestoreBounds.Location
+            formSize = Me.RestoreBounds.Size
         End If
         ' Written as "x,y,w,h", e.g. "100,50,860,478", the order ReadFormSize parses.
-        Dim thestr As String = String.Join(",", x.X, x.Y, h.Width, h.Height)
+        Dim thestr As String = String.Join(",", formLocation.X, formLocation.Y, formSize.Width, formSize.Height)
         Dim theStr2 As String = String.Join(",", Me.SplitContainer1.SplitterDistance, Me.SplitContainer2.SplitterDistance)
 
         My.Settings.fsize = thestr
@@ -504,12 +504,12 @@ Public Class frm00main
             theStr &= "server_path=" & setting.ServerPath & vbCrLf
             theStr &= "caption_font_size=" & setting.cap_fsize.ToString & vbCrLf
             theStr &= "tree_font_size=" & setting.tree_fsize.ToString & vbCrLf
-            Dim fName As String = System.AppDomain.CurrentDomain.BaseDirectory
-            Dim gg As String = fName & "setting\ephone.ini"
+            Dim mainPath As String = System.AppDomain.CurrentDomain.BaseDirectory
+            Dim settingFile As String = mainPath & "setting\ephone.ini"
 
             ' The setting folder must already exist in the application folder, or WriteAllText
             ' throws.
-            IO.File.WriteAllText(gg, theStr)
+            IO.File.WriteAllText(settingFile, theStr)
         End If
 
 
@@ -592,7 +592,7 @@ Public Class frm00main
         theTable.AppendChild(theBody)
 
         For Each Dr As DataRow In DT.Rows
-            Dim aa As Integer = 1
+            Dim colNumber As Integer = 1
             Dim theRow As HtmlElement = theDoc.CreateElement("TR")
             ' Dr(0) is taken as the row id, so id must be the first column of ext_list. EditData
             ' and DeleteData strip the "row" prefix again.
@@ -610,32 +610,32 @@ Public Class frm00main
                 theCOL = theDoc.CreateElement("TD")
                 ' Columns 1, 2 and 6 align right, and 3 to 5 are centred left-to-right. Any later
                 ' column gets no style.
-                If aa = 1 Then
+                If colNumber = 1 Then
                     theCOL.Style = Style_AlignRight
                 End If
-                If aa = 2 Then
+                If colNumber = 2 Then
                     theCOL.Style = Style_AlignRight
                 End If
-                If aa = 3 Then
+                If colNumber = 3 Then
                     theCOL.Style = Style_AlignCenter
                 End If
-                If aa = 4 Then
+                If colNumber = 4 Then
                     theCOL.Style = Style_AlignCenter
                 End If
-                If aa = 5 Then
+                If colNumber = 5 Then
                     theCOL.Style = Style_AlignCenter
                 End If
-                If aa = 6 Then
+                If colNumber = 6 Then
                     theCOL.Style = Style_AlignRight
                 End If
                 ' Numbering counts only displayed columns, since id is skipped; e.g. the first
                 ' shown cell of id 17 gets "col1row17".
-                theCOL.SetAttribute("ID", "col" & aa & "row" & rowID)
+                theCOL.SetAttribute("ID", "col" & colNumber & "row" & rowID)
                 If Not TypeOf (theVal) Is DBNull Then
                     theCOL.InnerText = theVal
                 End If
                 theRow.AppendChild(theCOL)
-                aa += 1
+                colNumber += 1
             Next
 
         Next
@@ -698,8 +698,8 @@ Public Class frm00main
         Dim Lst As New List(Of String)
         ' Cells are read in display order, so the shown columns must come as fname, lname, number,
         ' did, cellular, job; fewer than six cells throws on the indexing below.
-        For Each btn As HtmlElement In CurrentRow.All
-            Lst.Add(btn.InnerText)
+        For Each cell As HtmlElement In CurrentRow.All
+            Lst.Add(cell.InnerText)
         Next
         Dim frm As New frmDetails
         frm.Tag = "edit"
@@ -717,8 +717,8 @@ Public Class frm00main
     End Sub
     Private Sub DeleteData()
         If CurrentRow Is Nothing Then Exit Sub
-        Dim mainPaht As String = System.AppDomain.CurrentDomain.BaseDirectory
-        Dim sDB As String = mainPaht & "ext.accdb"
+        Dim mainPath As String = System.AppDomain.CurrentDomain.BaseDirectory
+        Dim sDB As String = mainPath & "ext.accdb"
         Dim rowID As String = CurrentRow.Id.ToString.Replace("row", "")
         Dim idValue As Long
         ' Parsing to Long means only a number goes into the query text.
