@@ -42,9 +42,7 @@ Public Class ClassAccess
         If dbName.EndsWith("price.mdb") Then pass = "YOUR_DB_PASSWORD"
 
         ' Names ending in accdb use the ACE 12.0 provider; all others, .mdb included, use Jet 4.0.
-        Dim version As Integer = IIf(dbName.EndsWith("accdb"), 2010, 1990)
-
-        If version = 2010 Then
+        If dbName.EndsWith("accdb") Then
             Return "Provider=Microsoft.ace.OLEDB.12.0;Data source=" & dbName & ";Jet OLEDB:Database Password=" & pass
         Else
             Return "Provider=Microsoft.Jet.OLEDB.4.0;Data source=" & dbName & ";Jet OLEDB:Database Password=" & pass
@@ -69,10 +67,8 @@ Public Class ClassAccess
             Next
 
             myAccessConn.Open()
-            Dim iaffected As Integer = myAccessCommand.ExecuteNonQuery()
+            ExecuteDB = myAccessCommand.ExecuteNonQuery()
             myAccessConn.Close()
-
-            ExecuteDB = iaffected
         Catch ex As OleDb.OleDbException
             strerr = ex.Message
             ExecuteDB = ex.ErrorCode
@@ -93,11 +89,9 @@ Public Class ClassAccess
     ''' </summary>
     Public Shared Function getDataTable(ByVal dbName As String, ByVal sSql As String, ByRef DT As DataTable, ByRef strerr As String) As Integer
         Dim odap As OleDbDataAdapter = New OleDbDataAdapter(sSql, GetConnectionString(dbName))
-        Dim RecordsAffected As Integer
 
         Try
-            RecordsAffected = odap.Fill(DT)
-            getDataTable = RecordsAffected
+            getDataTable = odap.Fill(DT)
 
         Catch ex As System.Data.OleDb.OleDbException
             strerr = ex.Message

@@ -52,7 +52,6 @@ Public Class frm00main
         GetLastButton()
     End Sub
     Private Sub LoadAllData()
-        Dim the_data As String = "the_data"
         ' Without the folder no buttons are made, and GetLastButton then finds none to click.
         If Not IO.Directory.Exists(setting.ServerPath) Then
             Exit Sub
@@ -120,11 +119,9 @@ Public Class frm00main
             Me.Tree1.Nodes(0).Expand()
 
             Try
-                Dim hold As String = di.Name
                 ' Substring(2) keeps the underscore, e.g. "08_רשימת קודים" gives "_רשימת
                 ' קודים.htm", which is why the names compared below start with "_".
-                Dim fname = hold.Substring(2) & ".htm"
-                Dim fullMain As String = setting.ServerPath & fname
+                Dim fname = di.Name.Substring(2) & ".htm"
                 Dim MainFile As String = GetMainFileName()
                 ' The flags are set before Navigate because Web1_DocumentCompleted reads them to
                 ' choose between filling codes and building the extension table.
@@ -157,7 +154,6 @@ Public Class frm00main
         Dim aryFiles() As String = IO.Directory.GetFileSystemEntries(CurrentDir, "??_*")
         Array.Sort(aryFiles, StringComparer.Ordinal)
         For Each item As String In aryFiles
-            Dim DirsPreNumber As String = item.Substring(0, 2)
             If IO.Directory.Exists(item) Then
                 Dim dirInfo As New System.IO.DirectoryInfo(item)
                 Dim dirName As String = dirInfo.Name
@@ -576,15 +572,13 @@ Public Class frm00main
         theHead.AppendChild(theTR)
 
         Dim theTH As HtmlElement
-        Dim capHeb As String
         For Each dc As DataColumn In DT.Columns
 
             If dc.ColumnName.ToLower = "id" Then Continue For
 
             theTH = theDoc.CreateElement("TH")
             theTH.Style = StyleHead
-            capHeb = ClassAccess.GetHebrewCaption(dc.ColumnName)
-            theTH.InnerText = capHeb
+            theTH.InnerText = ClassAccess.GetHebrewCaption(dc.ColumnName)
             theTR.AppendChild(theTH)
         Next
 
@@ -639,8 +633,6 @@ Public Class frm00main
             Next
 
         Next
-
-        theDoc = Nothing
     End Sub
     ''' <summary>
     ''' The database is in the application folder, not under ServerPath. Returns 0 unless
@@ -672,7 +664,6 @@ Public Class frm00main
     Private Sub SelectRow(ByVal sender As Object, ByVal e As EventArgs)
         Dim theRow As HtmlElement = DirectCast(sender, HtmlElement)
         If IsNothing(theRow) Then Exit Sub
-        Dim theTable As HtmlElementCollection = Web1.Document.All
         For Each el As HtmlElement In Web1.Document.All
             If IsNothing(el.Id) Then Continue For
             If Not el.Id.StartsWith("row") Then Continue For
@@ -703,7 +694,7 @@ Public Class frm00main
         Next
         Dim frm As New frmDetails
         frm.Tag = "edit"
-        frm.ID = CurrentRow.Id.ToString.Replace("row", "")
+        frm.ID = CurrentRow.Id.Replace("row", "")
         frm.extFname = Lst(0)
         frm.extLname = Lst(1)
         frm.extNumber = Lst(2)
@@ -719,7 +710,7 @@ Public Class frm00main
         If CurrentRow Is Nothing Then Exit Sub
         Dim mainPath As String = System.AppDomain.CurrentDomain.BaseDirectory
         Dim sDB As String = mainPath & "ext.accdb"
-        Dim rowID As String = CurrentRow.Id.ToString.Replace("row", "")
+        Dim rowID As String = CurrentRow.Id.Replace("row", "")
         Dim idValue As Long
         ' Parsing to Long means only a number goes into the query text.
         If Not Long.TryParse(rowID, idValue) Then
@@ -729,8 +720,8 @@ Public Class frm00main
         Dim sQuery As String = "DELETE FROM ext_list WHERE id=" & idValue.ToString
         Dim error_string As String = ""
 
-        Dim iResult = ClassAccess.ExecuteDB(sDB, sQuery, error_string)
-        ' Success is judged by error_string being empty, not by iResult.
+        ClassAccess.ExecuteDB(sDB, sQuery, error_string)
+        ' Success is judged by error_string being empty, not by the result.
         If error_string = "" Then
             Me.timerRefresh.Start()
         Else
